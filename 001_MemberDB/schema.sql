@@ -1,0 +1,6 @@
+CREATE TABLE [T_会員リスト] (
+	会員NO VARCHAR(10) PRIMARY KEY,
+	氏名 VARCHAR(20),
+	携帯番号 VARCHAR(50),
+	[メールアドレス] VARCHAR(50)
+);
