@@ -40,9 +40,12 @@ Public Class Form1
 		' データセットにテーブル定義を追加
 		myDs.Tables.Add("Sheet1")
 		myCnec.Open()
-		' データアダプターにコマンドを実行させる
-		myDa.Fill(myDs, "Sheet1")
-		myCnec.Close()
+		Try
+			' データアダプターにコマンドを実行させる
+			myDa.Fill(myDs, "Sheet1")
+		Finally
+			myCnec.Close()
+		End Try
 		' The member name must match the table name passed to Fill.
 		DataGrid1.SetDataBinding(myDs, "Sheet1")
 	End Sub

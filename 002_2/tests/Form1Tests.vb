@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports Xunit
 
 Public Class Form1Tests
@@ -23,6 +24,8 @@ Public Class Form1Tests
 		Using form As New Form1()
 			form.Show()
 			Assert.True(form.IsDisposed, "the form showed a grid")
+			Dim connection = CType(GetType(Form1).GetField("myCnec", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), IDbConnection)
+			Assert.Equal(ConnectionState.Closed, connection.State)
 		End Using
 	End Sub
 
